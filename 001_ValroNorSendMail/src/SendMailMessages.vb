@@ -1,6 +1,3 @@
-Imports System.ServiceModel
-
-
 <MessageContractAttribute(WrapperName:="sendMail", WrapperNamespace:="http://www.mailservice.example/MailSendWebservice/", IsWrapped:=True)>  _
 Public Class sendMailRequest
 
