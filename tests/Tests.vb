@@ -28,7 +28,10 @@ Public Class WebServiceTests
 
     <Fact>
     Public Sub LogDisksizeReportsEachReadyFixedOrRemovableDrive()
-        Dim lines As String() = WithStandIn(Sub() Call New IxraDex.DiskSize("ACME").LogDisksize()).Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
+        Dim disk As New IxraDex.DiskSize("ACME")
+        Dim lines As String() = WithStandIn(AddressOf disk.LogDisksize).Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
+        disk.Dispose()
+        Assert.Equal(ServiceModel.CommunicationState.Closed, disk.webserv.State)
         Assert.Equal(ReportedDrives, lines.Length)
         Assert.All(lines, Sub(line) Assert.StartsWith("LogDiskSpace Customer=ACME Computername=" & Environment.MachineName & " ", line))
     End Sub

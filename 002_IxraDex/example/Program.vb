@@ -2,8 +2,9 @@
 Module Program
     Sub Main(ByVal args As String())
         Try
-            Dim report As New IxraDex.DiskSize(args(0))
-            report.LogDisksize()
+            Using report As New IxraDex.DiskSize(args(0))
+                report.LogDisksize()
+            End Using
             Console.WriteLine("The disk-space report was sent.")
         Catch ex As Exception
             Console.Error.WriteLine(ex.Message)

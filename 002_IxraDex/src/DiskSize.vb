@@ -1,7 +1,8 @@
 Public Class DiskSize
+    Implements IDisposable
     Public Property m_Customername As String
     ''' <summary>
-    ''' Created once per instance and reused for every drive that LogDisksize reports.
+    ''' Created once per instance and reused for every drive that LogDisksize reports; Dispose closes it.
     ''' </summary>
     Public webserv As New IxraDex.BackupStatisticsReport.BackupStatisticsReportSoapClient
     Sub New(ByVal Customername As String)
@@ -24,13 +25,13 @@ Public Class DiskSize
                     ' Diskspace reporten
                     If drive.IsReady Then
                         ' Only fixed and removable drives are sent. Network, CD-ROM and RAM drives
-                        ' are skipped.
+                        ' are skipped, ready or not.
                         If drive.DriveType = IO.DriveType.Fixed OrElse drive.DriveType = IO.DriveType.Removable Then
                             ReportDiskToDB(drive.VolumeLabel, drive.Name, drive.TotalSize, drive.AvailableFreeSpace)
                         End If
-                    Else
-                        ' A drive that is not ready makes the call throw after the loop, even when
-                        ' every other drive was reported.
+                    ElseIf drive.DriveType = IO.DriveType.Fixed OrElse drive.DriveType = IO.DriveType.Removable Then
+                        ' A fixed or removable drive that is not ready makes the call throw after the
+                        ' loop, even when every other drive was reported.
                         sResults &= "Laufwerk nicht bereit. "
                     End If
                 Catch ex As Exception
@@ -58,6 +59,11 @@ Public Class DiskSize
         Catch ex As Exception
             Throw ex
         End Try
+    End Sub
+
+    ' Closes the service client; a faulted one can only be aborted.
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If webserv.State = ServiceModel.CommunicationState.Faulted Then webserv.Abort() Else webserv.Close()
     End Sub
 
     Public Class Disk_Information
