@@ -48,14 +48,14 @@ Public Class DiskSize
         End Try
     End Sub
 
-    Private Sub ReportDiskToDB(ByVal VolumeLetter As String, ByVal VolumeName As String, ByVal VolumeMaxSize As Int64, ByVal VolumeFreeSize As Int64)
+    Private Sub ReportDiskToDB(ByVal VolumeLabel As String, ByVal VolumeLetter As String, ByVal VolumeMaxSize As Int64, ByVal VolumeFreeSize As Int64)
         Try
             ' An empty label is replaced by the drive name, such as "C:\", so the label sent is
             ' never empty.
-            If String.IsNullOrEmpty(VolumeLetter) Then
-                VolumeLetter = VolumeName
+            If String.IsNullOrEmpty(VolumeLabel) Then
+                VolumeLabel = VolumeLetter
             End If
-            webserv.LogDiskSpace(m_Customername, My.Computer.Name, VolumeLetter, VolumeName, VolumeMaxSize, VolumeFreeSize)
+            webserv.LogDiskSpace(m_Customername, My.Computer.Name, VolumeLabel, VolumeLetter, VolumeMaxSize, VolumeFreeSize)
         Catch ex As Exception
             Throw ex
         End Try
